@@ -314,8 +314,8 @@ Public Class Form1
 
 
     ''' <summary>
-    ''' Switches to the Edit tab first, then loads the selected line. The parent node's text becomes
-    ''' filename and the line becomes oldtext, which save_Click later replaces.
+    ''' Switches to the Edit tab first, then loads the selected line. The parent node's path under the
+    ''' data folder becomes filename and the line becomes oldtext, which save_Click later replaces.
     ''' </summary>
     Private Sub edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles edit.Click
         If tpages.SelectedTab.Text = "Edit" Then
@@ -332,7 +332,7 @@ Public Class Form1
                     For Each node1 As TreeNode In node.Nodes
                         If node1.IsSelected Then
                             editbox.Text = node1.Text
-                            filename = node.Text
+                            filename = node.Text.Substring(Len(datapath)).TrimStart("\"c, "/"c)
                             oldtext = node1.Text
                             Exit Sub
                         End If

@@ -1,0 +1,2 @@
+Public Class Credits
+End Class
