@@ -33,7 +33,6 @@ Namespace Package
             Dim sharedGroup As UInt32 = If((indexType And 2UI) <> 0, reader.ReadUInt32(), 0UI)
             reader.ReadUInt32()
 
-            Indices.Clear()
             For i As Integer = 1 To count
                 Dim index As New DatabaseIndex
                 index.TypeId = If((indexType And 1UI) <> 0, sharedType, reader.ReadUInt32())

@@ -22,7 +22,6 @@ Namespace Properties
 
         Public Sub Read(ByVal input As Stream)
             Dim reader As New BinaryReader(input)
-            Values.Clear()
             For i As UInt32 = 1 To ReadUInt32(reader)
                 Dim value As New PropertyValue
                 value.Id = ReadUInt32(reader)
