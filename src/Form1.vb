@@ -105,9 +105,12 @@ Public Class Form1
             Dim input As New PropertyFile()
             Dim file As Stream = New FileStream(_path, FileMode.Open, FileAccess.Read)
             Dim output As Stream = New FileStream(xpath, FileMode.Create, FileAccess.Write)
-            converter.Convert(file, output)
-            file.Close()
-            output.Close()
+            Try
+                converter.Convert(file, output)
+            Finally
+                file.Close()
+                output.Close()
+            End Try
             ' Conversion runs on the UI thread. This lets the cresult log repaint between files.
             Application.DoEvents()
         Next
@@ -138,9 +141,12 @@ Public Class Form1
             Dim input As New PropertyFile()
             Dim file As Stream = New FileStream(_path, FileMode.Open, FileAccess.Read)
             Dim output As Stream = New FileStream(xpath, FileMode.Create, FileAccess.Write)
-            converter.Convert(file, output)
-            file.Close()
-            output.Close()
+            Try
+                converter.Convert(file, output)
+            Finally
+                file.Close()
+                output.Close()
+            End Try
         Next
 
         If recursive = False Then
@@ -197,6 +203,7 @@ Public Class Form1
         End Select
         sort.Search(Nothing, Nothing, Nothing)
         reslist.Nodes.Clear()
+        progress.Value = 0
         progress.Maximum = sort.Files.Count
         For Each nfoo In sort.Files
             filecount = filecount + 1
@@ -385,10 +392,10 @@ Public Class Form1
             My.Computer.FileSystem.WriteAllText(datapath & "\" & filename, file1, False, System.Text.Encoding.ASCII)
 
             For Each node As TreeNode In reslist.Nodes
-                If reslist.SelectedNode.FullPath <> node.FullPath Then
+                If reslist.SelectedNode.Parent Is node Then
                     For Each node1 As TreeNode In node.Nodes
-                        ' Within each file, only the first node whose text equals oldtext is
-                        ' updated.
+                        ' Only the saved file's nodes are looked at, and only the first whose text
+                        ' equals oldtext is updated.
                         If node1.Text = oldtext Then
                             node1.Text = editbox.Text
                             Exit For
@@ -451,7 +458,11 @@ Public Class Form1
         Dim input As Stream = openDialog.OpenFile
         ' Reading replaces DatabaseFiles. The type tree is rebuilt from scratch below.
         Dim package As New Gibbed.Spore.Package.DatabasePackedFile
-        package.Read(input)
+        Try
+            package.Read(input)
+        Finally
+            input.Close()
+        End Try
         Me.DatabaseFiles = package.Indices.ToArray
 
         ' Process the files.
