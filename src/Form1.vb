@@ -100,11 +100,11 @@ Public Class Form1
             End If
             ' Replace acts on every ".prop" in the full path, not only the extension. For example,
             ' "C:\a\x.prop" becomes "C:\a\x.prop.xml".
-            Dim xpath As String = _path.Replace(".prop", ".prop.xml")
-            cresult.AppendText(_path + vbCrLf + xpath + vbCrLf + vbCrLf)
+            Dim xmlpath As String = _path.Replace(".prop", ".prop.xml")
+            cresult.AppendText(_path + vbCrLf + xmlpath + vbCrLf + vbCrLf)
             Dim input As New PropertyFile()
             Dim file As Stream = New FileStream(_path, FileMode.Open, FileAccess.Read)
-            Dim output As Stream = New FileStream(xpath, FileMode.Create, FileAccess.Write)
+            Dim output As Stream = New FileStream(xmlpath, FileMode.Create, FileAccess.Write)
             Try
                 converter.Convert(file, output)
             Finally
@@ -135,12 +135,12 @@ Public Class Form1
             If _path.Contains(".prop") = False Then
                 Continue For
             End If
-            Dim xpath As String = _path
-            xpath = xpath.Replace(".prop.xml", ".prop")
-            Console.WriteLine("{0} => {1}", _path, xpath)
+            Dim proppath As String = _path
+            proppath = proppath.Replace(".prop.xml", ".prop")
+            Console.WriteLine("{0} => {1}", _path, proppath)
             Dim input As New PropertyFile()
             Dim file As Stream = New FileStream(_path, FileMode.Open, FileAccess.Read)
-            Dim output As Stream = New FileStream(xpath, FileMode.Create, FileAccess.Write)
+            Dim output As Stream = New FileStream(proppath, FileMode.Create, FileAccess.Write)
             Try
                 converter.Convert(file, output)
             Finally
@@ -165,15 +165,15 @@ Public Class Form1
     ''' one match gets one tree node, with one child node per matching line.
     ''' </summary>
     Private Sub start_Click() Handles start.Click
-        Dim thing = datapath
+        Dim searchpath = datapath
         If exbox.Text = "" Then
             MsgBox("An error has occured! You must enter a file extension.", MsgBoxStyle.Critical, "SporeEdit v1.8 - Error")
             Exit Sub
         End If
 
-        Dim sort As FileSearch
+        Dim search As FileSearch
         Dim filecount As Integer = 0
-        Dim nfoo As FileInfo
+        Dim file As FileInfo
         If My.Computer.FileSystem.DirectoryExists(datapath) = False Then
             MsgBox("An error has occured! Directory '" & datapath & "' does not exist! Please specify correct directory.", MsgBoxStyle.Critical, "SporeEdit v1.8 - Error")
             Exit Sub
@@ -190,29 +190,29 @@ Public Class Form1
         Select Case exbox.Text
             Case ".prop.xml"
                 If My.Computer.FileSystem.DirectoryExists(datapath & "\prop") Then
-                    thing = datapath & "\prop"
+                    searchpath = datapath & "\prop"
                 End If
-                sort = New FileSearch(New DirectoryInfo(thing), "*.prop.xml", "*")
+                search = New FileSearch(New DirectoryInfo(searchpath), "*.prop.xml", "*")
             Case ".trigger"
                 If My.Computer.FileSystem.DirectoryExists(datapath & "\trigger") Then
-                    thing = datapath & "\trigger"
+                    searchpath = datapath & "\trigger"
                 End If
-                sort = New FileSearch(New DirectoryInfo(thing), "*.trigger", "*")
+                search = New FileSearch(New DirectoryInfo(searchpath), "*.trigger", "*")
             Case Else
-                sort = New FileSearch(New DirectoryInfo(thing), "*." + exbox.Text, "*")
+                search = New FileSearch(New DirectoryInfo(searchpath), "*." + exbox.Text, "*")
         End Select
-        sort.Search(Nothing, Nothing, Nothing)
+        search.Search(Nothing, Nothing, Nothing)
         reslist.Nodes.Clear()
         progress.Value = 0
-        progress.Maximum = sort.Files.Count
-        For Each nfoo In sort.Files
+        progress.Maximum = search.Files.Count
+        For Each file In search.Files
             filecount = filecount + 1
             progress.Increment(1)
             ' Only files whose full path contains the entered extension text are scanned.
-            If nfoo.FullName.Contains(exbox.Text) Then
+            If file.FullName.Contains(exbox.Text) Then
                 Dim rbool As Integer = 0
 
-                readallt = My.Computer.FileSystem.ReadAllText(nfoo.FullName)
+                readallt = My.Computer.FileSystem.ReadAllText(file.FullName)
                 lines = readallt.Split(vbCr)
                 For Each line In lines
                     ' The match ignores case, because both sides are upper-cased.
@@ -220,7 +220,7 @@ Public Class Form1
                         ' The file node is created only on the first match, so files with no match
                         ' add nothing.
                         If rbool = 0 Then
-                            node = reslist.Nodes.Add(nfoo.FullName)
+                            node = reslist.Nodes.Add(file.FullName)
                             rbool = 1
                         End If
                         line = line.Replace(vbCr, "")
@@ -301,16 +301,16 @@ Public Class Form1
 
             ' The file is named month-day-year without leading zeros and is appended to. Repeated
             ' outputs on the same day collect in one file.
-            Dim thing As String = Application.StartupPath + "\output\" + CStr(My.Computer.Clock.LocalTime.Month) + "-" + CStr(My.Computer.Clock.LocalTime.Day) + "-" + CStr(My.Computer.Clock.LocalTime.Year) + ".txt"
+            Dim outputfile As String = Application.StartupPath + "\output\" + CStr(My.Computer.Clock.LocalTime.Month) + "-" + CStr(My.Computer.Clock.LocalTime.Day) + "-" + CStr(My.Computer.Clock.LocalTime.Year) + ".txt"
 
 
             For Each node As TreeNode In reslist.Nodes
 
-                My.Computer.FileSystem.WriteAllText(thing, node.Text + vbCrLf + vbCrLf, True)
+                My.Computer.FileSystem.WriteAllText(outputfile, node.Text + vbCrLf + vbCrLf, True)
 
                 For Each node1 As TreeNode In node.Nodes
 
-                    My.Computer.FileSystem.WriteAllText(thing, node1.Text + vbCrLf + vbCrLf + vbCrLf + vbCrLf, True)
+                    My.Computer.FileSystem.WriteAllText(outputfile, node1.Text + vbCrLf + vbCrLf + vbCrLf + vbCrLf, True)
                 Next
             Next
             MsgBox("Output completed!")
@@ -384,12 +384,12 @@ Public Class Form1
                 End If
             End If
 
-            Dim file1 As String
-            file1 = My.Computer.FileSystem.ReadAllText(datapath & "\" & filename)
+            Dim contents As String
+            contents = My.Computer.FileSystem.ReadAllText(datapath & "\" & filename)
             ' Every occurrence of oldtext in the file is replaced, not only the selected line.
-            file1 = file1.Replace(oldtext, editbox.Text)
+            contents = contents.Replace(oldtext, editbox.Text)
             ' The file is written as ASCII, so any non-ASCII character becomes '?'.
-            My.Computer.FileSystem.WriteAllText(datapath & "\" & filename, file1, False, System.Text.Encoding.ASCII)
+            My.Computer.FileSystem.WriteAllText(datapath & "\" & filename, contents, False, System.Text.Encoding.ASCII)
 
             For Each node As TreeNode In reslist.Nodes
                 If reslist.SelectedNode.Parent Is node Then
