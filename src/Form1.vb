@@ -77,8 +77,7 @@ Public Class Form1
             Dim name As String = iterator.Current.Value
             Dim hash As UInt32
             If id.StartsWith("(hash(") = True AndAlso id.EndsWith("))") = True Then
-                Dim temp As String = id.Substring(6, id.Length - 8)
-                hash = StringHelpers.FNV(temp)
+                hash = StringHelpers.FNV(id.Substring(6, id.Length - 8))
             Else
                 hash = StringHelpers.GetHexNumber(id)
             End If
@@ -102,7 +101,6 @@ Public Class Form1
             ' "C:\a\x.prop" becomes "C:\a\x.prop.xml".
             Dim xmlpath As String = _path.Replace(".prop", ".prop.xml")
             cresult.AppendText(_path + vbCrLf + xmlpath + vbCrLf + vbCrLf)
-            Dim input As New PropertyFile()
             Dim file As Stream = New FileStream(_path, FileMode.Open, FileAccess.Read)
             Dim output As Stream = New FileStream(xmlpath, FileMode.Create, FileAccess.Write)
             Try
@@ -138,7 +136,6 @@ Public Class Form1
             Dim proppath As String = _path
             proppath = proppath.Replace(".prop.xml", ".prop")
             Console.WriteLine("{0} => {1}", _path, proppath)
-            Dim input As New PropertyFile()
             Dim file As Stream = New FileStream(_path, FileMode.Open, FileAccess.Read)
             Dim output As Stream = New FileStream(proppath, FileMode.Create, FileAccess.Write)
             Try
